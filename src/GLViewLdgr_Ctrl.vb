@@ -281,7 +281,7 @@ Public Class GLViewLdgr_Ctrl
         mQuery = mQuery & "dt3.BranCode,dt3.VochType,dt3.VochNo,dt3.Refno,dt3.Remarks,"
         ' A zero decimal column with two places. It gives the DataTable a ClosAmnt column that the
         ' loop below fills with the running balance.
-        mQuery = mQuery & "isnull(dt3.debit,0) as Debit,isnull(dt3.credit,0) as Credit,000000000000.00 as ClosAmnt "
+        mQuery = mQuery & "isnull(dt3.debit,0) as debit,isnull(dt3.credit,0) as credit,000000000000.00 as ClosAmnt "
         mQuery = mQuery & "from ("
         mQuery = mQuery & "select 2 as Seqno,a.acctcode,isnull(a.dramount,0) as debit,isnull(a.cramount,0) as credit,"
         mQuery = mQuery & "a.brancode,a.vochtype,a.vochno,a.vochdate,a.remarks,a.refno,a.refdate,a.acctcorr as corrcode "
@@ -432,8 +432,8 @@ Public Class GLViewLdgr_Ctrl
             .Columns("acctdesc").Width = 250
             .Columns("acctdesc").Visible = False
             .Columns("vochdate").Width = 70
-            .Columns("SeqNo").Width = 10
-            .Columns("SeqNo").Visible = False
+            .Columns("Seqno").Width = 10
+            .Columns("Seqno").Visible = False
             .Columns("brancode").Width = 35
             .Columns("vochtype").Width = 45
             .Columns("vochno").Width = 70

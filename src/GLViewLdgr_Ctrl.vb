@@ -689,7 +689,7 @@ Public Class GLViewLdgr_Ctrl
     End Sub
 
     ''' <summary>
-    ''' Only the first character of each item, taken as a number, is compared with sBranCode.
+    ''' The branch code at the start of each item, taken as a number, is compared with sBranCode.
     ''' Matching items are checked and all others unchecked.
     ''' </summary>
     Private Sub BranDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BranDefault.Click
@@ -698,7 +698,7 @@ Public Class GLViewLdgr_Ctrl
         BranchList.ClearSelected()
         For i = 0 To BranchList.Items.Count - 1
             BranchList.SelectedItem = i
-            If Val(Strings.Left(UCase(BranchList.Items(i).ToString), 1)) = sBranCode Then
+            If Val(BranchList.Items(i).ToString) = sBranCode Then
                 BranchList.SetItemCheckState(i, CheckState.Checked)
             Else
                 BranchList.SetItemCheckState(i, CheckState.Unchecked)

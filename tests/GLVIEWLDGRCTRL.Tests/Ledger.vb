@@ -67,7 +67,7 @@ Module Ledger
                         Dim message As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                         seen.Add(If(message Is Nothing, f.Text, message.GetValue(f)))
                         If answer IsNot Nothing Then answer(f)
-                        If f.Visible Then f.Close()
+                        If Not f.IsDisposed AndAlso f.Visible Then f.Close()
                     Next
                 End Sub
             timer.Start()

@@ -281,7 +281,7 @@ Public Class GLViewLdgr_Ctrl
         mQuery = mQuery & "dt3.BranCode,dt3.VochType,dt3.VochNo,dt3.Refno,dt3.Remarks,"
         ' A zero decimal column with two places. It gives the DataTable a ClosAmnt column that the
         ' loop below fills with the running balance.
-        mQuery = mQuery & "isnull(dt3.debit,0) as debit,isnull(dt3.credit,0) as credit,000000000000.00 as ClosAmnt "
+        mQuery = mQuery & "isnull(dt3.debit,0) as Debit,isnull(dt3.credit,0) as Credit,000000000000.00 as ClosAmnt "
         mQuery = mQuery & "from ("
         mQuery = mQuery & "select 2 as Seqno,a.acctcode,isnull(a.dramount,0) as debit,isnull(a.cramount,0) as credit,"
         mQuery = mQuery & "a.brancode,a.vochtype,a.vochno,a.vochdate,a.remarks,a.refno,a.refdate,a.acctcorr as corrcode "
@@ -441,10 +441,10 @@ Public Class GLViewLdgr_Ctrl
 
             .Columns("remarks").Width = 200
 
-            .Columns("debit").Width = 100
-            .Columns("debit").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            .Columns("credit").Width = 100
-            .Columns("credit").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("Debit").Width = 100
+            .Columns("Debit").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            .Columns("Credit").Width = 100
+            .Columns("Credit").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             .Columns("ClosAmnt").Width = 100
             .Columns("ClosAmnt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 

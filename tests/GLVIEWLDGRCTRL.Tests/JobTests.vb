@@ -129,7 +129,7 @@ Public Class JobTests
             Show(frm, "1100", 1)
             Dim lines As String() = Nothing
             Dim seen = Answering(Sub() DoubleClickRow(frm.DataGridView1, 1),
-                Sub(f) lines = CType(f.Controls(f.Controls.Count - 1), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("acctcode").Value & " " & r.Cells("debit").Value & " " & r.Cells("credit").Value)).ToArray())
+                Sub(f) lines = CType(f.Controls(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("acctcode").Value & " " & r.Cells("debit").Value & " " & r.Cells("credit").Value)).ToArray())
             Assert.Equal({"JV 2"}, seen)
             Assert.Equal({"1100 250.75 0", "2100 0 250.75"}, lines)
             Assert.Empty(Answering(Sub() DoubleClickRow(frm.DataGridView1, 0)))

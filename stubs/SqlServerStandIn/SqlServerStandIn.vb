@@ -55,13 +55,11 @@ Public Class TSqlDataAdapter
                 While reader.Read()
                     Dim values(reader.FieldCount - 1) As Object
                     For i As Integer = 0 To reader.FieldCount - 1
-                        If reader.IsDBNull(i) Then
-                            values(i) = DBNull.Value
-                        ElseIf reader.GetFieldType(i) Is GetType(Double) OrElse reader.GetFieldType(i) Is GetType(Long) Then
-                            real(i) = real(i) OrElse reader.GetFieldType(i) Is GetType(Double)
+                        ' GetValue converts to the first row's type; GetDecimal reads this row's number.
+                        values(i) = reader.GetValue(i)
+                        If TypeOf values(i) Is Long OrElse TypeOf values(i) Is Double Then
+                            real(i) = real(i) OrElse TypeOf values(i) Is Double
                             values(i) = reader.GetDecimal(i)
-                        Else
-                            values(i) = reader.GetValue(i)
                         End If
                     Next
                     rows.Add(values)

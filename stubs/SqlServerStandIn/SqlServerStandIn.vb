@@ -35,7 +35,7 @@ Public Class TSqlDataAdapter
 
     Private Shared ReadOnly IsoDate As New Regex("^\d{4}-\d{2}-\d{2}( \d{2}:\d{2}(:\d{2}(\.\d+)?)?)?$")
 
-    Public Shared Function ToSqlite(ByVal tsql As String) As String
+    Private Shared Function ToSqlite(ByVal tsql As String) As String
         Dim sql As String = Regex.Replace(tsql, "\bisnull\s*\(", "ifnull(", RegexOptions.IgnoreCase)
         Return Regex.Replace(sql, "\bconvert\s*\(\s*varchar\s*\(\s*8\s*\)\s*,\s*([^,()]+?)\s*,\s*112\s*\)",
                              "strftime('%Y%m%d',$1)", RegexOptions.IgnoreCase)

@@ -8,12 +8,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub LinkedAccountIsShownAtOnceOverTheRestoredRange()
-        Dim startup As String
-        Using first = Ledger.Open()
-            startup = sStartupPath
-            Show(first, "1100", 1)
-        End Using
-        Using frm = Ledger.Open(linkDoc:="1100", startup:=startup)
+        Using frm = Reopen(linkDoc:="1100")
             Assert.Equal("Cash", frm.acctcdfm_desc.Text)
             Assert.Equal("2026-11-01|0|||100|0|100", Rows(frm)(0))
             Assert.Equal(5, frm.DataGridView1.RowCount)
@@ -70,7 +65,7 @@ Public Class JobTests
             Dim seen = Answering(Sub() frm.cmdShowReport.PerformClick())
             Assert.Equal({"Please dont use date beyond { " & Format(Today.AddDays(-30), sDtFormatMMM) & " } "}, seen)
             Assert.Equal(Today.AddDays(-30), frm.datefm.Value.Date)
-            Assert.Equal(Today.AddDays(-30).AddDays(30), frm.dateto.Value.Date)
+            Assert.Equal(Today, frm.dateto.Value.Date)
             Assert.Equal(0, frm.DataGridView1.RowCount)
 
             sReportLimitDays = 0

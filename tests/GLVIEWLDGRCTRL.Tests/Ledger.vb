@@ -32,6 +32,14 @@ Module Ledger
         Return frm
     End Function
 
+    ''' <summary>Shows account 1100 once, so its range is saved, then opens the window again.</summary>
+    Function Reopen(Optional ByVal linkDoc As String = "") As GLViewLdgr_Ctrl
+        Using first = Open()
+            Show(first, "1100", 1)
+        End Using
+        Return Open(linkDoc, startup:=sStartupPath)
+    End Function
+
     ''' <summary>Sets the range and the checked branches, then clicks Show.</summary>
     Sub Show(ByVal frm As GLViewLdgr_Ctrl, ByVal acctcode As String, ByVal ParamArray branches() As Integer)
         frm.acctcdfm.Text = acctcode

@@ -2,12 +2,7 @@
 Public Class ViewerTests
     <Fact>
     Public Sub OpeningRestoresTheSavedRangeAndChecksOnlyTheUsersBranch()
-        Dim startup As String = Nothing
-        Using first = Ledger.Open()
-            startup = sStartupPath
-            Show(first, "1100", 1)
-        End Using
-        Using frm = Ledger.Open(startup:=startup)
+        Using frm = Reopen()
             Dim version = FileVersionInfo.GetVersionInfo(IO.Path.Combine(Folder, "GLVIEWLDGRCTRL.dll")).FileVersion
             Assert.Equal("General Ledger @ Demo Co (tester) Rel. " & version, frm.Text)
             Assert.Equal(#11/1/2026#, frm.datefm.Value.Date)

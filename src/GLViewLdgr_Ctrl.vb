@@ -175,15 +175,15 @@ Public Class GLViewLdgr_Ctrl
         Dim mdayscount As Integer
         ' A limit of 0 turns the check off. The count includes today: a from-date 10 days back
         ' gives 11. For example, with a limit of 90 and a from-date 100 days back, the count is
-        ' 101. The range is then reset to 90 days back through 30 days after that, the pickers are
-        ' updated, and nothing is shown.
+        ' 101. The range is then reset to 89 days back (a count of 90, the oldest the limit takes)
+        ' through 30 days after that, the pickers are updated, and nothing is shown.
         If sReportLimitDays <> 0 Then
             mdayscount = 0
 
             mdayscount = DateDiff(DateInterval.Day, mdatefm, Now)
             mdayscount += 1
             If mdayscount > sReportLimitDays Then
-                mdatefm = Now.AddDays(sReportLimitDays * -1)
+                mdatefm = Now.AddDays((sReportLimitDays - 1) * -1)
                 mdateto = mdatefm.AddDays(30)
                 MsgBox("Please dont use date beyond { " & Format((mdatefm), sDtFormatMMM) & " } ")
                 datefm.Value = mdatefm
@@ -656,6 +656,7 @@ Public Class GLViewLdgr_Ctrl
         With myhtmlrpt
             .WebBrowser1.DocumentText = TmpStr
             .ShowDialog()
+            .Dispose()
         End With
 
     End Sub

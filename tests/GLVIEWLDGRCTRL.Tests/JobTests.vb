@@ -63,10 +63,11 @@ Public Class JobTests
             frm.datefm.Value = Today.AddDays(-30)
             frm.DataGridView1.DataSource = Nothing
             Dim seen = Answering(Sub() frm.cmdShowReport.PerformClick())
-            Assert.Equal({"Please dont use date beyond { " & Format(Today.AddDays(-30), sDtFormatMMM) & " } "}, seen)
-            Assert.Equal(Today.AddDays(-30), frm.datefm.Value.Date)
-            Assert.Equal(Today, frm.dateto.Value.Date)
+            Assert.Equal({"Please dont use date beyond { " & Format(Today.AddDays(-29), sDtFormatMMM) & " } "}, seen)
+            Assert.Equal(Today.AddDays(-29), frm.datefm.Value.Date)
+            Assert.Equal(Today.AddDays(1), frm.dateto.Value.Date)
             Assert.Equal(0, frm.DataGridView1.RowCount)
+            Assert.Empty(Answering(Sub() frm.cmdShowReport.PerformClick()))
 
             sReportLimitDays = 0
             Show(frm, "1100", 1)

@@ -28,7 +28,7 @@ Public Class GLViewLdgr_Ctrl
         Select Case KeyCode
 
             Case Keys.Enter
-                Dim mObj As String = Me.ActiveControl.GetType.Name.Trim.ToString.ToUpper
+                Dim mObj As String = Me.ActiveControl.GetType.Name.Trim.ToUpper
 
 
                 If mObj = "TextBox".ToUpper Then
@@ -128,8 +128,8 @@ Public Class GLViewLdgr_Ctrl
         End If
 
         If Len(Trim(acctcdfm.Text)) > 0 Then
-            mdatefm = Format(datefm.Value, sDTDefaultFMT).ToString
-            mdateto = Format(dateto.Value, sDTDefaultFMT).ToString
+            mdatefm = Format(datefm.Value, sDTDefaultFMT)
+            mdateto = Format(dateto.Value, sDTDefaultFMT)
             misErrors = Nothing
             If misErrors > 0 Then
                 Exit Sub
@@ -727,7 +727,7 @@ Public Class GLViewLdgr_Ctrl
         sb.Append("</head>")
         sb.Append("<body>")
         sb.Append("<br />")
-        sb.Append("<center><h1>" & System.Net.WebUtility.HtmlEncode(Convert.ToString(scompnameprint)) & "</center></h1>")
+        sb.Append("<center><h1>" & System.Net.WebUtility.HtmlEncode(scompnameprint) & "</center></h1>")
         sb.Append("<center><h3>General Ledger</center></h3>")
         sb.Append("<center><h3>For the Period : " & Format(datefm.Value, sDtFormatMMM) & " - " & Format((dateto.Value), sDtFormatMMM) & "</center></h3>")
         sb.Append("<br />")

@@ -208,11 +208,9 @@ Public Class GLViewLdgr_Ctrl
 
             Dim svalue As String = UCase(objItem.ToString)
 
-            ' create object to store words
-            Dim value As String = svalue
             ' create array of delimiters or separator
             Dim delimeterChars() As String = {"-"}
-            Dim words() As String = value.Split(delimeterChars, StringSplitOptions.RemoveEmptyEntries)
+            Dim words() As String = svalue.Split(delimeterChars, StringSplitOptions.RemoveEmptyEntries)
 
             For Each word As String In words
                 sbranlist = sbranlist & word
@@ -274,7 +272,6 @@ Public Class GLViewLdgr_Ctrl
     Private Sub ShowLedger()
         Dim mdocbal As Decimal
         Dim mrow As DataRow
-        Dim mcnt As Integer
         Cursor = Cursors.AppStarting
 
         mQuery = "select dt3.AcctCode,x.AcctDesc,dt3.VochDate,dt3.SeqNo,"
@@ -390,7 +387,6 @@ Public Class GLViewLdgr_Ctrl
         mQuery = mQuery & "order by dt3.acctcode,x.acctdesc,dt3.seqno,dt3.vochdate,dt3.vochtype,dt3.vochno "
 
         ' The grid setup below needs a rowid column, and the SELECT itself does not return one.
-        dtTable = New DataTable("RptTable")
         dtTable = getdataseq(dsnCompType, dsnCompStr, mQuery)
 
         'cleanup balances-------------------------------------------------
@@ -457,7 +453,6 @@ Public Class GLViewLdgr_Ctrl
         ttrcr.Text = Format(Val(ttrcr.Text), "#,#00.00")
         tclosamnt.Text = Format(Val(tclosamnt.Text), "#,#00.00")
 
-        mcnt = DataGridView1.ColumnCount - 1
         ' RowCount holds data rows only, because AllowUserToAddRows is False.
         If DataGridView1.RowCount > 0 Then
             cmdPrnt.Enabled = True
@@ -648,7 +643,6 @@ Public Class GLViewLdgr_Ctrl
 
         Cursor = Cursors.AppStarting
 
-        TmpStr = ""
         TmpStr = ConvertToHtmlFile()
 
         Cursor = Cursors.Default
@@ -711,7 +705,6 @@ Public Class GLViewLdgr_Ctrl
     ''' Renders the visible grid columns, in grid order, as an HTML table, followed by a totals row.
     ''' </summary>
     Private Function ConvertToHtmlFile() As String
-        Dim myconvert As String = ""
         Dim sb As New StringBuilder
         Dim x, y As Integer
 
@@ -733,10 +726,6 @@ Public Class GLViewLdgr_Ctrl
         sb.Append("<br />")
         sb.Append("<center><h3>Account : " & System.Net.WebUtility.HtmlEncode(acctcdfm.Text) & " - " & System.Net.WebUtility.HtmlEncode(acctcdfm_desc.Text) & "</center></h3>")
         sb.Append("<br />")
-        Dim mysource As String = ""
-        mysource = "ROWID,TRANNO,VOCHDATE,SEQNO,BRANCODE,VOCHTYPE,VOCHNO,REFNO,REFDATE,CORRDESC,REMARKS,DEBIT,CREDIT,CLOSAMNT"
-        Dim mysort As String = ""
-        mysort = "ROWID,TRANNO,SEQNO,DEBIT,CREDIT,CLOSAMNT"
         sb.Append("<p class='ex1'>")
         sb.Append("<table width='100%' align='center' border='1px' cellpadding='5' cellspacing='0' ")
         sb.Append("style='border: solid 1px blue; font-size: x-small;'>")
@@ -849,9 +838,7 @@ Public Class GLViewLdgr_Ctrl
         sb.Append("</body>")
         sb.Append("</html>")
 
-        myconvert = sb.ToString
-
-        Return myconvert
+        Return sb.ToString
     End Function
 
     Private Sub cmdprnt2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

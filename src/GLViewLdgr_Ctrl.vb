@@ -49,7 +49,7 @@ Public Class GLViewLdgr_Ctrl
         End Select
 
     End Function
-    Private Sub GLGenldgr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub GLViewLdgr_Ctrl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim myrows As Integer
         Dim mdtbranches As DataTable
 
@@ -657,7 +657,7 @@ Public Class GLViewLdgr_Ctrl
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExt.Click
         Me.Close()
     End Sub
-    Private Sub GenLedgr_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub GLViewLdgr_Ctrl_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Cursor = Cursors.Default
     End Sub
     Private Sub ExitToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem2.Click

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
-''' <summary>Each job of the window, run from its control, with the rules it rests on.</summary>
-Public Class JobTests
+''' <summary>Each task of the window, run from its control, with the rules it rests on.</summary>
+Public Class ControlTests
     Private Shared Sub Raise(ByVal ctl As Control, ByVal handler As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {e})
     End Sub
